@@ -22,6 +22,6 @@ Public Class Avci
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        RMF.Show()
+        RecommendToFriendForm.Show()
     End Sub
 End Class

@@ -217,13 +217,13 @@ Public Class Form1
 
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
         Me.Hide()
-        RMF.Show()
+        RecommendToFriendForm.Show()
     End Sub
 
     Private Sub SearchTextBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchTextBox2.Click
 
         If SearchTextBox2.Text = "Alex Example" Then
-            biodvb.ShowDialog()
+            InfoForm.ShowDialog()
         End If
         
 
@@ -268,7 +268,7 @@ Public Class Form1
     End Sub
 
     Private Sub LinkLabel1_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        SD.Show()
+        SelectDictionaryForm.Show()
         Me.Hide()
 
     End Sub
@@ -343,13 +343,13 @@ Public Class Form1
     End Sub
 
     Private Sub AeroGlassButton2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AeroGlassButton2.Click
-        SD.Show()
+        SelectDictionaryForm.Show()
         Me.Hide()
     End Sub
 
     Private Sub AboutProductToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutProductToolStripMenuItem.Click
         Me.Hide()
-        Apvb.Show()
+        AboutForm.Show()
     End Sub
 
     Private Sub CompanyInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompanyInfoToolStripMenuItem.Click
@@ -482,17 +482,17 @@ Public Class Form1
 
     Private Sub SelectDictionaryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectDictionaryToolStripMenuItem.Click
         Me.Hide()
-        SD.Show()
+        SelectDictionaryForm.Show()
     End Sub
 
     Private Sub RecommendToFriendToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecommendToFriendToolStripMenuItem.Click
         Me.Hide()
-        RMF.Show()
+        RecommendToFriendForm.Show()
     End Sub
 
     Private Sub WordMachineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WordMachineToolStripMenuItem.Click
         Me.Hide()
-        Apvb.Show()
+        AboutForm.Show()
     End Sub
 
     Private Sub BelriDorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BelriDorToolStripMenuItem.Click
@@ -515,7 +515,7 @@ Public Class Form1
         If AeroGlassButton3.Enabled = False Then
             MsgBox("Select dictionary to proceed.", MsgBoxStyle.Critical, "Error : 0xc004")
             Me.Hide()
-            SD.Show()
+            SelectDictionaryForm.Show()
         Else
             AeroGlassButton3.PerformClick()
 

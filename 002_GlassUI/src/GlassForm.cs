@@ -390,7 +390,7 @@ namespace GlassUI {
                     // Tint alpha is the glass color's alpha capped at 96 of 255, so glass still
                     // shows through BackColor. While the exclusion clip is set, this rectangle
                     // lies wholly in the excluded area and nothing is drawn.
-                    using(Brush brush = new SolidBrush(Color.FromArgb(Math.Min(GlassUtilities.SystemGlassColor.A, 96), BackColor))) {
+                    using(Brush brush = new SolidBrush(Color.FromArgb(Math.Min((int)GlassUtilities.SystemGlassColor.A, 96), BackColor))) {
                         graphics.FillRectangle(brush, clientArea);
                     }
                 }

@@ -285,6 +285,14 @@ namespace GlassUI
         }
 
         /// <summary>
+        /// Draws the themed text with the default glow size of 8.
+        /// </summary>
+        public static IntPtr DrawThemedText( Graphics graphics, string text, Font font, Rectangle bounds, Color textColor, TextFormatFlags format )
+        {
+            return DrawThemedText( graphics, text, font, bounds, textColor, format, 8 );
+        }
+
+        /// <summary>
         /// Draws the themed text.
         /// </summary>
         /// <remarks>This function draws glowed text based on the VisualStyle of the application</remarks>
@@ -405,6 +413,14 @@ namespace GlassUI
         }
 
         /// <summary>
+        /// Measures the themed text with the default glow size of 8.
+        /// </summary>
+        public static Size MeasureThemedText( Graphics graphics, string text, Font font, Size size, TextFormatFlags format )
+        {
+            return MeasureThemedText( graphics, text, font, size, format, 8 );
+        }
+
+        /// <summary>
         /// Measures the themed text.
         /// </summary>
         /// <remarks>Given the text, font, and constraints, the dimensions of the text is returned, but
@@ -452,6 +468,14 @@ namespace GlassUI
             }
 
             return retVal;
+        }
+
+        /// <summary>
+        /// Renders the standard content with the default glow size of 8.
+        /// </summary>
+        public static void RenderStandardContent( Graphics graphics, Rectangle bounds, string text, Font font, Image image, System.Drawing.ContentAlignment textAlignment, System.Drawing.ContentAlignment imageAlignment, TextImageRelation textImageRelation, Color textColor, bool wordWrap )
+        {
+            RenderStandardContent( graphics, bounds, text, font, image, textAlignment, imageAlignment, textImageRelation, textColor, wordWrap, 8 );
         }
 
         /// <summary>

@@ -119,7 +119,7 @@ namespace GlassUI
                     return -1;
                 // With no list, or an index past the image count, -1 is reported, but the stored
                 // index is kept.
-                if (ImageList.Images.Count < imageIndex)
+                if (ImageList.Images.Count <= imageIndex)
                     return -1;
                 return imageIndex;
             }

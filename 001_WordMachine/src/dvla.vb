@@ -1,0 +1,6 @@
+''' <summary>
+''' WordMachine's license agreement, shown read-only.
+''' </summary>
+Public Class dvla
+
+End Class

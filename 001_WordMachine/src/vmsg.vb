@@ -1,0 +1,6 @@
+''' <summary>
+''' The program's messages to its user, shown read-only.
+''' </summary>
+Public Class vmsg
+
+End Class
