@@ -1,15 +1,16 @@
 ''' <summary>
 ''' Exit and closing the main window end the whole program, so they are checked by a run of their
-''' own: this assembly started as a program, which starts WordMachine's main window and then uses
-''' the tray menu's Exit or closes the window. Exit code 0 means the program ended there.
+''' own: this assembly started as a program, which starts WordMachine through its own start and
+''' then uses the tray menu's Exit or closes the main window. Exit code 0 means the program ended
+''' there.
 ''' </summary>
 Public Module ExitRun
 
     Public Function Main(ByVal args As String()) As Integer
-        Dim window = WordMachine.My.MyProject.Forms.Form1
         Dim timer As New Windows.Forms.Timer With {.Interval = 500}
         AddHandler timer.Tick, Sub()
                                    timer.Stop()
+                                   Dim window = WordMachine.My.MyProject.Forms.Form1
                                    If args(0) = "tray" Then
                                        window.ToolStripButton7.PerformClick()
                                        window.ExitToolStripMenuItem.PerformClick()
@@ -18,7 +19,7 @@ Public Module ExitRun
                                    End If
                                End Sub
         timer.Start()
-        Application.Run(window)
+        WordMachine.My.MyApplication.Main(args)
         Return 3
     End Function
 End Module

@@ -113,6 +113,7 @@ Public Class MainWindowTests
                 main.ToolStripButton7.PerformClick()
                 Assert.False(main.Visible)
                 Assert.True(main.NotifyIcon1.Visible)
+                Assert.NotNull(main.NotifyIcon1.Icon)
                 main.OpenWordMachineToolStripMenuItem.PerformClick()
                 Assert.True(main.Visible)
                 Assert.False(main.NotifyIcon1.Visible)
