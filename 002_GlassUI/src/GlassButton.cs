@@ -543,7 +543,7 @@ namespace GlassUI
         {
             base.OnSizeChanged( e );
             if ( this.AutoSize )
-                this.OnAutoSizeChanged();
+                this.OnAutoSizeChanged( e );
         }
         #endregion
 

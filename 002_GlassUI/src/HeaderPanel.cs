@@ -821,8 +821,7 @@ namespace GlassUI
             {
                 if (ImageIndex != -1)
                 {
-                    // The getter lets an index equal to Count through, so the bound is checked
-                    // again before indexing.
+                    // The bound is checked again before indexing.
                     if (ImageList.Images.Count > ImageIndex)
                         image = ImageList.Images[ImageIndex];
                 }

@@ -31,6 +31,32 @@ namespace GlassUI
             }
         }
 
+        /// <summary>
+        /// Paints as a button does, except for the background: that comes from the renderer's
+        /// DrawItemBackground, which GlassToolStripRenderer draws as a tab. ToolStripButton's own
+        /// painting would cover it with a button face.
+        /// </summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            if (Owner == null) return;
+            ToolStripRenderer renderer = Owner.Renderer;
+            renderer.DrawItemBackground(new ToolStripItemRenderEventArgs(e.Graphics, this));
+
+            // The image sits at the left of the content area and the text takes the rest.
+            Rectangle content = ContentRectangle;
+            if ((DisplayStyle & ToolStripItemDisplayStyle.Image) != 0 && Image != null)
+            {
+                Size size = ImageScaling == ToolStripItemImageScaling.SizeToFit ? Owner.ImageScalingSize : Image.Size;
+                renderer.DrawItemImage(new ToolStripItemImageRenderEventArgs(e.Graphics, this,
+                    new Rectangle(content.Left, content.Top + (content.Height - size.Height) / 2, size.Width, size.Height)));
+                content.X += size.Width;
+                content.Width -= size.Width;
+            }
+            if ((DisplayStyle & ToolStripItemDisplayStyle.Text) != 0)
+                renderer.DrawItemText(new ToolStripItemTextRenderEventArgs(e.Graphics, this, Text, content,
+                    Enabled ? ForeColor : SystemColors.GrayText, Font, TextAlign));
+        }
+
         protected override void OnClick(EventArgs e)
         {
             Checked = true;

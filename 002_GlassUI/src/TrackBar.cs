@@ -596,7 +596,7 @@ namespace GlassUI {
             }
             else {
                 point.Offset(0, -7);
-                return maximum - (int) (point.Y / pixelsPerValue) + minimum;
+                return maximum - (int) (point.Y / pixelsPerValue);
             }
         }
 
