@@ -2,11 +2,15 @@
 // - the shell's opening of a web address or document: Process.Start with UseShellExecute hands
 //   the target to xdg-open (Mono's own shell execute never runs it);
 // - the web browser engine behind WebBrowser: a navigation is kept as the control's Url, the
-//   control is never busy, and Url = Nothing unloads the page instead of throwing.
+//   control is never busy, and Url = Nothing unloads the page instead of throwing;
+// - drawing a double buffer onto a device context (BufferedGraphics.Render(IntPtr), which Mono
+//   leaves unimplemented): it is drawn on Graphics.FromHdc of that context.
 // Installed by this assembly's module initializer, which runs the first time the program uses
-// a type of this assembly (Form1 does so as it is created).
+// a type of this assembly (Form1 does so as it is created); the GlassUI example and GlassUI's
+// tests run it at their start.
 using System;
 using System.Diagnostics;
+using System.Drawing;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using HarmonyLib;
@@ -36,6 +40,8 @@ namespace Stubs
                 prefix: new HarmonyMethod(typeof(MonoShims), nameof(GetUrl)));
             harmony.Patch(AccessTools.PropertyGetter(typeof(WebBrowser), nameof(WebBrowser.IsBusy)),
                 prefix: new HarmonyMethod(typeof(MonoShims), nameof(NotBusy)));
+            harmony.Patch(AccessTools.Method(typeof(BufferedGraphics), nameof(BufferedGraphics.Render), new[] { typeof(IntPtr) }),
+                prefix: new HarmonyMethod(typeof(MonoShims), nameof(RenderToDC)));
         }
 
         private static bool ShellStart(ProcessStartInfo startInfo, ref Process __result)
@@ -56,6 +62,14 @@ namespace Stubs
         private static bool GetUrl(WebBrowser __instance, ref Uri __result)
         {
             pages.TryGetValue(__instance, out __result);
+            return false;
+        }
+
+        // The parameter is named as Mono names it.
+        private static bool RenderToDC(BufferedGraphics __instance, IntPtr targetDC)
+        {
+            using (Graphics target = Graphics.FromHdc(targetDC))
+                __instance.Render(target);
             return false;
         }
 

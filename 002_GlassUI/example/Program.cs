@@ -1,5 +1,7 @@
 using System;
 using System.Drawing;
+using System.Reflection;
+using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
 namespace GlassUI.Example
@@ -67,6 +69,8 @@ namespace GlassUI.Example
         [STAThread]
         private static void Main()
         {
+            // Under Mono, the stand-ins from stubs/ for what Windows gives a program.
+            RuntimeHelpers.RunModuleConstructor(Assembly.Load("Stubs").ManifestModule.ModuleHandle);
             Application.EnableVisualStyles();
             Application.SetCompatibleTextRenderingDefault(false);
             Application.Run(new ExampleForm());

@@ -12,22 +12,22 @@ namespace GlassUI.Tests
         private static int HeaderHeight(HeaderPanel panel) => panel.HeaderFont.Height + 12;
 
         [Fact]
-        public void HeaderPanelDrawsItsHeaderTextAndImageAboveTheClientArea() => Ui.Run(() =>
+        public void HeaderPanelPaintsItsHeaderTextAndImageOnScreenAboveTheClientArea() => Ui.Run(() =>
         {
-            HeaderPanel panel = new HeaderPanel { Text = "Header", Bounds = new Rectangle(10, 20, 150, 100), HeaderBackColor = Color.Navy, HeaderForeColor = Color.Yellow };
+            HeaderPanel panel = new HeaderPanel { Text = "Header", Bounds = new Rectangle(10, 20, 150, 100), HeaderBackColor = Color.Navy, HeaderForeColor = Color.Yellow, BackColor = Color.White };
+            bool handlerPainted = false;
+            panel.PaintNonClient += (sender, e) => handlerPainted = true;
             using (Ui.Show(panel))
             {
                 int header = HeaderHeight(panel);
                 Assert.Equal(new Size(150, 100 - header), panel.ClientSize);
 
-                bool handlerPainted = false;
-                panel.PaintNonClient += (sender, e) => handlerPainted = true;
+                Assert.True(Ui.WaitFor(() => handlerPainted));
                 Func<Color, bool> text = color => color.R > 200 && color.G > 200 && color.B < 100;
-                using (Bitmap bitmap = PaintNonClient(panel))
+                using (Bitmap bitmap = OnScreen(panel))
                 {
-                    Assert.True(handlerPainted);
                     Assert.True(Ui.Count(bitmap, new Rectangle(0, 0, 150, header), text) > 5);
-                    Assert.Equal(Color.Empty.ToArgb(), bitmap.GetPixel(75, header + 10).ToArgb());
+                    Assert.Equal(Color.White.ToArgb(), bitmap.GetPixel(75, header + 10).ToArgb());
                 }
 
                 // The image sits at the header's left: Image, replaced by a valid ImageIndex of
@@ -46,17 +46,19 @@ namespace GlassUI.Tests
             }
         });
 
-        private static Bitmap PaintNonClient(HeaderPanel panel)
+        /// <summary>Reads the panel, header included, back from the screen once it has painted.</summary>
+        private static Bitmap OnScreen(HeaderPanel panel)
         {
+            Ui.WaitFor(() => false, 100);
             Bitmap bitmap = new Bitmap(panel.Width, panel.Height);
             using (Graphics graphics = Graphics.FromImage(bitmap))
-                Ui.Call(panel, "OnPaintNonClient", new PaintEventArgs(graphics, panel.ClientRectangle));
+                graphics.CopyFromScreen(panel.Parent.PointToScreen(panel.Location), Point.Empty, panel.Size);
             return bitmap;
         }
 
         private static int PixelOf(HeaderPanel panel, Point point)
         {
-            using (Bitmap bitmap = PaintNonClient(panel))
+            using (Bitmap bitmap = OnScreen(panel))
                 return bitmap.GetPixel(point.X, point.Y).ToArgb();
         }
 

@@ -3,6 +3,7 @@ using System.Collections.Concurrent;
 using System.Diagnostics;
 using System.Drawing;
 using System.Reflection;
+using System.Runtime.CompilerServices;
 using System.Runtime.ExceptionServices;
 using System.Threading;
 using System.Windows.Forms;
@@ -24,6 +25,8 @@ namespace GlassUI.Tests
 
         private static Thread StartUiThread()
         {
+            // Under Mono, the stand-ins from stubs/ for what Windows gives a program.
+            RuntimeHelpers.RunModuleConstructor(Assembly.Load("Stubs").ManifestModule.ModuleHandle);
             Thread thread = new Thread(() =>
             {
                 foreach (Action item in work.GetConsumingEnumerable())
