@@ -46,7 +46,8 @@ namespace Stubs
 
         private static bool ShellStart(ProcessStartInfo startInfo, ref Process __result)
         {
-            if (!startInfo.UseShellExecute) return true;
+            // Without a file name Process.Start itself throws, as it does on Windows.
+            if (!startInfo.UseShellExecute || startInfo.FileName.Length == 0) return true;
             var open = new ProcessStartInfo("xdg-open", "\"" + startInfo.FileName.Replace("\"", "\\\"") + "\"") { UseShellExecute = false };
             __result = Process.Start(open);
             return false;

@@ -190,10 +190,10 @@ Public Class Form1
     Private Sub SearchTextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     ''' <summary>
-    ''' Opens url with the shell. Before any search has run, url is Nothing.
+    ''' Opens url with the shell. Before any search has run, url is Nothing and nothing is opened.
     ''' </summary>
     Private Sub AeroGlassButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AeroGlassButton1.Click
-        System.Diagnostics.Process.Start(url)
+        If url IsNot Nothing Then System.Diagnostics.Process.Start(url)
     End Sub
     Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
 
@@ -508,11 +508,11 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Panel7 lies over the right end of the search box and acts as its button. AeroGlassButton3 is
-    ''' disabled whenever the keyword is empty or the placeholder, so this branch runs then too.
+    ''' Panel7 lies over the right end of the search box and acts as its button. With a dictionary
+    ''' chosen and the keyword empty, AeroGlassButton3 is disabled and the click does nothing.
     ''' </summary>
     Private Sub Panel7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel7.Click
-        If AeroGlassButton3.Enabled = False Then
+        If AeroGlassButton2.Text = "Select Dictionary" Then
             MsgBox("Select dictionary to proceed.", MsgBoxStyle.Critical, "Error : 0xc004")
             Me.Hide()
             SelectDictionaryForm.Show()

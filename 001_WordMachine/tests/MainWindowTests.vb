@@ -40,12 +40,13 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub EmptyKeywordShowsThePanelAndTheSearchIconAsksForADictionary()
+    Public Sub EmptyKeywordShowsThePanelAndWithNoDictionaryTheSearchIconAsksForOne()
         Run(Sub()
                 Dim main = MainWindow()
                 ChooseDictionary(main, "Wikipedia.org", "")
                 Assert.True(main.Panel4.Visible)
                 Assert.False(main.AeroGlassButton3.Enabled)
+                ChooseDictionary(main, "Select Dictionary", "")
                 Dim message As String = Nothing
                 OnDialog(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = "Error : 0xc004"),
                          Sub() Click(main.Panel7),
@@ -60,6 +61,10 @@ Public Class MainWindowTests
     <Fact>
     Public Sub OpenInDefaultBrowserOpensTheLastSearch()
         Run(Sub()
+                ' Before any search there is nothing to open.
+                Using fresh As New WordMachine.Form1()
+                    Assert.Empty(Opened(Sub() Click(fresh.AeroGlassButton1), 0))
+                End Using
                 Dim main = MainWindow()
                 ChooseDictionary(main, "thesaurus.com", "quick")
                 main.AeroGlassButton3.PerformClick()
