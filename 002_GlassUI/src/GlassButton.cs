@@ -57,9 +57,13 @@ namespace GlassUI
 
         public void PerformClick()
         {
-            // CanSelect is false for a hidden or disabled button, so no Click is raised then.
+            // CanSelect is false for a hidden or disabled button, so no Click is raised then. As
+            // for any IButtonControl, the form takes the button's DialogResult first.
             if ( this.CanSelect )
+            {
+                if ( this.FindForm() != null ) this.FindForm().DialogResult = this.dialogResult;
                 base.OnClick( EventArgs.Empty );
+            }
         }
         #endregion
 
@@ -443,6 +447,7 @@ namespace GlassUI
             {
                 // A matching mnemonic raises Click directly, without the CanSelect or Pressed
                 // checks used by the mouse and keyboard paths.
+                if ( this.FindForm() != null ) this.FindForm().DialogResult = this.dialogResult;
                 base.OnClick( EventArgs.Empty );
                 return true;
             }
@@ -504,8 +509,8 @@ namespace GlassUI
 
             if ( this.ImageList != null )
             {
-                if ( this.imageIndex != -1 )
-                    img = this.ImageList.Images[imageIndex];
+                if ( this.ImageIndex != -1 )
+                    img = this.ImageList.Images[ImageIndex];
                 if ( this.imageKey.Length > 0 )
                     img = imageList.Images[ imageKey] ;
             }
@@ -522,6 +527,8 @@ namespace GlassUI
                 textColor, true, 8, Enabled );
                 e.Graphics.ResetClip();
             }
+            // A list image is a copy made by the lookup.
+            if ( img != null && img != this.Image ) img.Dispose();
             if ( this.Focused && this.ShowFocusCues && this.TabStop )
                 ControlPaint.DrawFocusRectangle( e.Graphics, clientRect, this.ForeColor, this.BackColor );
 
@@ -560,8 +567,8 @@ namespace GlassUI
             Image img = this.Image;
             if ( this.ImageList != null )
             {
-                if ( this.imageIndex != -1 )
-                    img = this.ImageList.Images[imageIndex];
+                if ( this.ImageIndex != -1 )
+                    img = this.ImageList.Images[ImageIndex];
                 if ( this.imageKey.Length > 0 )
                     img = imageList.Images[ imageKey] ;
             }

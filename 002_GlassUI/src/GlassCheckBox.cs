@@ -73,6 +73,7 @@ namespace GlassUI
                 // Switching to Button drops the box width from the preferred size, so the control
                 // refits here.
                 if (AutoSize) Size = GetPreferredSize(Size);
+                Invalidate();
             }
         }
 
@@ -134,13 +135,11 @@ namespace GlassUI
             set
             {
                 // Setting Checked to true leaves an Indeterminate state as it is, because it
-                // already reads as checked.
+                // already reads as checked. CheckState raises CheckedChanged.
                 if (value != this.Checked)
                 {
                     CheckState = value ? CheckState.Checked : CheckState.Unchecked;
                 }
-                OnCheckedChanged(EventArgs.Empty);
-                Invalidate();
             }
         }
 
@@ -158,7 +157,9 @@ namespace GlassUI
                 if (!Enum.IsDefined(typeof(CheckState), value)) throw new InvalidEnumArgumentException("value", (int)value, typeof(CheckState));
                 if (checkState != value)
                 {
+                    bool wasChecked = Checked;
                     checkState = value;
+                    if (wasChecked != Checked) OnCheckedChanged(EventArgs.Empty);
                     OnCheckStateChanged(EventArgs.Empty);
                     Invalidate();
                 }
@@ -274,8 +275,9 @@ namespace GlassUI
             // and FontHeight 15 put its top at 12 - 7 = 5.
             Rectangle drawingRect = Appearance == Appearance.Button ? ClientRectangle : new Rectangle(2, Height / 2 - size / 2, size, size);
 
-            // A partly transparent BackColor needs the parent painted underneath first.
-            if (BackColor.A < 255) DrawParentBackground(pevent.Graphics);
+            // A partly transparent BackColor needs the parent painted underneath first, which the
+            // base does where the control supports a transparent BackColor.
+            if (BackColor.A < 255 && !GetStyle(ControlStyles.SupportsTransparentBackColor)) DrawParentBackground(pevent.Graphics);
 
             if (Appearance == Appearance.Button)
             {
@@ -305,7 +307,8 @@ namespace GlassUI
                         Rectangle rect = ClientRectangle;
                         // The hover glow fills the whole client area, not just the box, and is
                         // drawn before the box so the box stays on top.
-                        using (PathGradientBrush glowBrush = new PathGradientBrush(GlassUtilities.RoundedRectangle(rect, 2)))
+                        using (GraphicsPath glowPath = GlassUtilities.RoundedRectangle(rect, 2))
+                        using (PathGradientBrush glowBrush = new PathGradientBrush(glowPath))
                         {
                             glowBrush.CenterColor = GlowColor;
                             glowBrush.SurroundColors = new Color[] { Color.Transparent };
@@ -514,9 +517,12 @@ namespace GlassUI
             if (checkStateChanged != null) checkStateChanged(this, eventArgs);
         }
 
+        /// <summary>
+        /// No event belongs to the control state: ControlState repaints, and derived classes can
+        /// react here.
+        /// </summary>
         protected virtual void OnControlStateChanged(EventArgs eventArgs)
         {
-            if (checkStateChanged != null) checkStateChanged(this, eventArgs);
         }
 
         #endregion

@@ -216,8 +216,9 @@ namespace GlassUI {
 			base.OnPaintBackground(pevent);
 
             // The parent shows through only when BackColor is not fully opaque. Transparent, with
-            // alpha 0, is the case on glass.
-            if (BackColor.A < 255)
+            // alpha 0, is the case on glass. A control that supports a transparent BackColor has
+            // the parent drawn under the tint by the base already.
+            if (BackColor.A < 255 && !GetStyle(ControlStyles.SupportsTransparentBackColor))
                 DrawParentBackground(pevent.Graphics);
 
 		}

@@ -223,8 +223,9 @@ namespace GlassUI {
                     if(m.Result.ToInt32() == (Int32)NativeMethods.USER32.HitTest.HTCLIENT) {
                         // LParam packs the screen point as two 16-bit words; Point(Int32) takes
                         // the low word as X and the high word as Y, and PointToClient turns it
-                        // into form coordinates for the caption test.
-                        Int32 hitTest = OnNonClientHitTest(PointToClient(new Point(m.LParam.ToInt32())));
+                        // into form coordinates for the caption test. Only the low 32 bits
+                        // count, so a 64-bit LParam with a negative Y does not overflow.
+                        Int32 hitTest = OnNonClientHitTest(PointToClient(new Point((Int32)(Int64)m.LParam)));
                         if(hitTest != -1) {
                             m.Result = (IntPtr)hitTest;
                             // Returning here skips base.WndProc, which would run default
@@ -319,13 +320,14 @@ namespace GlassUI {
 
         /// <summary>Scales the glass region.</summary>
         protected virtual void ScaleMargin(SizeF factor, BoundsSpecified specified) {
-            Single newleft = margin.Left * factor.Width;
-            Single newTop = margin.Top * factor.Height;
-            Single newRight = margin.Right * factor.Width;
-            Single newBottom = margin.Bottom * factor.Height;
+            Single newleft = margin.Left == -1 ? -1 : margin.Left * factor.Width;
+            Single newTop = margin.Top == -1 ? -1 : margin.Top * factor.Height;
+            Single newRight = margin.Right == -1 ? -1 : margin.Right * factor.Width;
+            Single newBottom = margin.Bottom == -1 ? -1 : margin.Bottom * factor.Height;
 
             // Each side scales by its axis factor and the cast truncates; at factor 1.5 a top of
-            // 25 becomes 37. checked throws OverflowException when a result exceeds Int32.
+            // 25 becomes 37. A -1 side, the full glass marker, stays -1. checked throws
+            // OverflowException when a result exceeds Int32.
             // Assigning through GlassMargin raises MarginChanged.
             GlassMargin = new Padding(checked((Int32)newleft), checked((Int32)newTop), checked((Int32)newRight), checked((Int32)newBottom));
         }
@@ -437,9 +439,9 @@ namespace GlassUI {
                         && thisGlassMargin.Bottom != -1)) {
                         return true;
                     }
-                    Rectangle controlGlobalLocation = RectangleToScreen(control.Bounds);
+                    Rectangle controlGlobalLocation = control.Parent.RectangleToScreen(control.Bounds);
 
-                    Rectangle clientArea = ClientRectangle;
+                    Rectangle clientArea = RectangleToScreen(ClientRectangle);
 
                     checked {
                         clientArea.X += thisGlassMargin.Left;
@@ -527,7 +529,7 @@ namespace GlassUI {
         /// </summary>
         [cc.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")]
         private Boolean ShouldSerializeGlowColor(ToolStrip target) {
-            return !((Color)glowColor[target]).IsEmpty;
+            return glowColor.Contains(target) && !((Color)glowColor[target]).IsEmpty;
         }
 
         /// <summary>

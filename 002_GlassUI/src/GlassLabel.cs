@@ -233,12 +233,14 @@ namespace GlassUI
             if (ImageList != null)
             {
                 // If both index and key are set, the key lookup runs last and wins.
-                if (imageIndex != -1) i = ImageList.Images[imageIndex];
+                if (ImageIndex != -1) i = ImageList.Images[ImageIndex];
                 if (imageKey.Length > 0) i = imageList.Images[imageKey];
             }
 
             GlassUtilities.RenderStandardContent(e.Graphics, ClientRectangle,
                 Text, Font, i, TextAlign, ImageAlign, TextImageRelation, ForeColor, true);
+            // A list image is a copy made by the lookup.
+            if (i != null && i != Image) i.Dispose();
         }
 
         /// <summary>
@@ -293,7 +295,7 @@ namespace GlassUI
 
             if (ImageList != null)
             {
-                if (imageIndex != -1) i = ImageList.Images[imageIndex];
+                if (ImageIndex != -1) i = ImageList.Images[ImageIndex];
                 if (imageKey.Length > 0) i = imageList.Images[imageKey];
             }
 

@@ -406,13 +406,15 @@ namespace GlassUI
 				checkRectangle.X -= checkIcon.Width;
 				checkRectangle.Y += (iconRectangle.Height - checkIcon.Height) / 2;
 				e.Graphics.DrawImageUnscaled(checkIcon, checkRectangle);
+				checkIcon.Dispose();
 			}
 
-			// Draw icons.
+			// Draw icons. The icon is a copy or a blank bitmap made for this paint.
 			if (icon != null) e.Graphics.DrawImageUnscaled(icon, iconRectangle);
+			if (icon != null) icon.Dispose();
 
 			// Draw labels.
-			GlassUtilities.DrawThemedText(e.Graphics, e.Item.Text, font, labelRectangle, headerForeColor, format, 4);
+			GlassUtilities.DrawThemedText(e.Graphics, e.Item.Text, font, labelRectangle, e.Item.ForeColor, format, 4);
 			// The tile subitem is drawn only when the native width of the main text fits the
 			// label, one line below that text.
 			if (subItem != null && StringWidthInternal(e.Item.Text) <= labelRectangle.Width)
@@ -422,6 +424,9 @@ namespace GlassUI
 				labelRectangle.Height -= measuredSize.Height;
 				GlassUtilities.DrawThemedText(e.Graphics, subItem.Text, altFont, labelRectangle, subItem.ForeColor, format, 4);
 			}
+			// The underlined and tile fonts are made for this paint.
+			if (font != e.Item.Font) font.Dispose();
+			if (altFont != e.Item.Font) altFont.Dispose();
 		}
 
 		protected override void OnDrawSubItem(DrawListViewSubItemEventArgs e)
@@ -443,6 +448,7 @@ namespace GlassUI
 				TextFormatFlags.TextBoxControl |
 				TextFormatFlags.VerticalCenter;
 			GlassUtilities.DrawThemedText(e.Graphics, e.SubItem.Text, font, e.SubItem.Bounds, e.SubItem.ForeColor, flags, 8);
+			if (font != e.Item.Font) font.Dispose();
 		}
 
 		protected override void OnDrawColumnHeader(DrawListViewColumnHeaderEventArgs e)
@@ -501,7 +507,7 @@ namespace GlassUI
 			{
 				case 0x002B: // WM_DRAWITEM
 					DRAWITEMSTRUCT drawItem = (DRAWITEMSTRUCT)m.GetLParam(typeof(DRAWITEMSTRUCT));
-					if (drawItem.CtlType == UIOWNER.LISTVIEW)
+					if (drawItem.CtlType == UIOWNER.HEADER)
 					{
 						ListViewItemStates state = (ListViewItemStates)drawItem.itemState;
 						if (state == 0) state = ListViewItemStates.Default;
@@ -516,8 +522,8 @@ namespace GlassUI
 								OnDrawColumnHeader(drawArgs);
 							}
 						}
-						// A nonzero result marks WM_DRAWITEM as handled for list view items,
-						// whether or not a device context was supplied.
+						// A nonzero result marks WM_DRAWITEM as handled for header items, whether
+						// or not a device context was supplied.
 						m.Result = (IntPtr)1;
 					}
 					break;

@@ -87,6 +87,7 @@ namespace GlassUI
                 // re-measured.
                 if (AutoSize)
                     Size = GetPreferredSize(Size);
+                Invalidate();
             }
         }
         [Browsable(false)]
@@ -240,8 +241,9 @@ namespace GlassUI
             Rectangle glyphRectangle = Appearance == Appearance.Button ?
                 ClientRectangle : new Rectangle(2, Height / 2 - glyphSize / 2, glyphSize, glyphSize);
 
-            // A translucent BackColor needs the parent's pixels drawn underneath first.
-            if (BackColor.A < 255)
+            // A translucent BackColor needs the parent's pixels drawn underneath first, which the
+            // base does where the control supports a transparent BackColor.
+            if (BackColor.A < 255 && !GetStyle(ControlStyles.SupportsTransparentBackColor))
                 DrawParentBackground(pevent.Graphics);
 
 
@@ -295,8 +297,8 @@ namespace GlassUI
                 {
                     Rectangle r = ClientRectangle;
 
-                            using (PathGradientBrush hotGB = new PathGradientBrush(
-                                GlassUtilities.RoundedRectangle(r, 2)))
+                            using (GraphicsPath hotPath = GlassUtilities.RoundedRectangle(r, 2))
+                            using (PathGradientBrush hotGB = new PathGradientBrush(hotPath))
                             {
                                 hotGB.CenterColor = GlowColor;
                                 hotGB.SurroundColors = new Color[] { Color.Transparent };

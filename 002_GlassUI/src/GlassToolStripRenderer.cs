@@ -165,6 +165,7 @@ namespace GlassUI
                 // Disabled items get a greyed copy made by the base renderer.
                 Image image = e.Item.Enabled ? e.Image : CreateDisabledImage(e.Image);
                 e.Graphics.DrawImage(image, e.ImageRectangle);
+                if (image != e.Image) image.Dispose();
             }
         }
 
@@ -181,14 +182,15 @@ namespace GlassUI
             // Centres the text vertically in the item. Default: (24 - 16) / 2 = 4. TextAboveImage
             // centres text and image as one block: with height 48, image 16, text 16 the text top
             // is (48 - 16 - 16) / 2 = 8. ImageAboveText puts it below the image: (48 + 16 - 16) /
-            // 2 = 24.
+            // 2 = 24. An item without an image counts a height of 0.
+            int imageHeight = e.Item.Image == null ? 0 : e.Item.Image.Height;
             switch (e.Item.TextImageRelation)
             {
                 case TextImageRelation.TextAboveImage:
-                    r.Y = (e.Item.Bounds.Height - e.Item.Image.Height - r.Height) / 2;
+                    r.Y = (e.Item.Bounds.Height - imageHeight - r.Height) / 2;
                     break;
                 case TextImageRelation.ImageAboveText:
-                    r.Y = (e.Item.Bounds.Height + e.Item.Image.Height - r.Height) / 2;
+                    r.Y = (e.Item.Bounds.Height + imageHeight - r.Height) / 2;
                     break;
                 default:
                     r.Y = (e.Item.Bounds.Height - r.Height) / 2;
@@ -259,7 +261,8 @@ namespace GlassUI
                         // bevelled edge.
                         bounds.Inflate(-1, -1);
                         path.Reset();
-                        path.AddPath(GlassUtilities.RoundedRectangle(bounds, 3), false);
+                        using (GraphicsPath inner = GlassUtilities.RoundedRectangle(bounds, 3))
+                            path.AddPath(inner, false);
 
                         p.Color = Color.FromArgb(192, Color.White);
                         e.Graphics.DrawPath(p, path);
@@ -853,7 +856,8 @@ namespace GlassUI
 
 
                     scalePath.Reset();
-                    scalePath.AddPath(TabPath(scaleTransform, 7, item.TabOrientation), false);
+                    using (GraphicsPath inner = TabPath(scaleTransform, 7, item.TabOrientation))
+                        scalePath.AddPath(inner, false);
                     p.Color = Color.FromArgb(192, Color.White);
                     e.Graphics.DrawPath(p, scalePath);
                 }
@@ -1030,6 +1034,7 @@ namespace GlassUI
                             graphics.SetClip(path, CombineMode.Replace);
                             graphics.FillPath(glow, glowPath);
                             graphics.SetClip(clip, CombineMode.Replace);
+                            clip.Dispose();
                         }
                     }
                 }
@@ -1045,7 +1050,8 @@ namespace GlassUI
 
                     bounds.Inflate(-1, -1);
                     path.Reset();
-                    path.AddPath(GlassUtilities.RoundedRectangle(bounds, 3), false);
+                    using (GraphicsPath inner = GlassUtilities.RoundedRectangle(bounds, 3))
+                        path.AddPath(inner, false);
 
                     p.Color = Color.FromArgb(192, Color.White);
                     graphics.DrawPath(p, path);

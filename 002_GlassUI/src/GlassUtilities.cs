@@ -362,7 +362,7 @@ namespace GlassUI
             // The glow is drawn into this 32-bit section so DTT_COMPOSITED can write per-pixel
             // alpha.
             IntPtr mhBitmap = NativeMethods.GDI32.CreateDIBSection( hdc, ref biRgb, 0, IntPtr.Zero, IntPtr.Zero, 0 );
-            NativeMethods.GDI32.SelectObject( mDC, mhBitmap );
+            IntPtr oBitmap = NativeMethods.GDI32.SelectObject( mDC, mhBitmap );
             // Copies the area of the target under bounds into the memory bitmap with SRCPAINT
             // (OR), so the glow is laid over what is already painted.
             NativeMethods.GDI32.BitBlt( mDC, 0, 0, bounds.Width, bounds.Height, hdc, 
@@ -398,10 +398,13 @@ namespace GlassUI
                 NativeMethods.GDI32.SelectObject( hdc, clipHdc );
                 NativeMethods.GDI32.BitBlt( hdc, bounds.Left, bounds.Top, bounds.Width, bounds.Height, mDC, 0, 0,
                     ( uint ) NativeMethods.GDI32.TernaryRasterOperations.SRCCOPY );
-                NativeMethods.GDI32.DeleteObject( clipHdc );
             }
+            NativeMethods.GDI32.DeleteObject( clipHdc );
+            clip.Dispose();
 
-            NativeMethods.GDI32.SelectObject( hdc, oFont );
+            // The memory DC gets its own font and bitmap back, so both can be deleted.
+            NativeMethods.GDI32.SelectObject( mDC, oFont );
+            NativeMethods.GDI32.SelectObject( mDC, oBitmap );
             NativeMethods.GDI32.DeleteObject( hFont );
             NativeMethods.GDI32.DeleteObject( mhBitmap );
             NativeMethods.GDI32.DeleteDC( mDC );
@@ -453,9 +456,9 @@ namespace GlassUI
                 if( NativeMethods.UXTHEME.GetThemeTextExtent( hTheme, hdc, 0, 0, text, -1, ( int ) format, ref textBounds, out shadowBounds ) == 0 )
                     retVal = shadowBounds.ToRectangle().Size;
 
-                graphics.ReleaseHdc();
                 NativeMethods.GDI32.SelectObject( hdc, oldFont );
                 NativeMethods.GDI32.DeleteObject( hFont );
+                graphics.ReleaseHdc();
 
                 // The glow is added once per axis. An 80x16 extent with glow 8 gives 88x24.
                 retVal.Width  += glowSize;
@@ -892,7 +895,8 @@ namespace GlassUI
                     bounds.Inflate( -1, -1 );
 
                     path.Reset();
-                    path.AddPath( RoundedRectangle( bounds, radius - 1, corners ), false );
+                    using( GraphicsPath inner = RoundedRectangle( bounds, radius - 1, corners ) )
+                        path.AddPath( inner, false );
 
                     // An empty glow color falls back to white at alpha 192.
                     p.Color = glowColor.IsEmpty ? Color.FromArgb( 192, Color.White ) : glowColor;

@@ -295,13 +295,14 @@ namespace GlassUI
                 case 0x85: // WM_NCPAINT
                     // The caption is drawn first. wParam is then replaced by a region covering the
                     // whole window so DefWndProc paints the rest of the frame. The region is
-                    // deleted afterwards because GetHRegion created it for this call only.
+                    // deleted afterwards because GetHRegion created it for this call only, and the
+                    // message is then done: base.WndProc does not paint the frame again.
                     NCPaint();
                     m.WParam = GetHRegion();
                     base.DefWndProc(ref m);
                     NativeMethods.GDI32.DeleteObject(m.WParam);
                     m.Result = IntPtr.Zero;
-                    break;
+                    return false;
 
                 case 0x317: // WM_PRINT
                     var options = (NativeMethods.USER32.PRINTFLAGS)m.LParam.ToInt32();
@@ -341,6 +342,8 @@ namespace GlassUI
         [PermissionSet(SecurityAction.Demand, Name = "FullTrust")]
         private void PostWndProc(ref Message m)
         {
+            // The WM_NC* mouse messages pack the screen point in the low 32 bits of lParam; a
+            // 64-bit lParam with a negative Y is above Int32.MaxValue, so it is truncated.
             var point = Point.Empty;
             switch (m.Msg)
             {
@@ -372,7 +375,7 @@ namespace GlassUI
                 case 0xa1: // WM_NCLBUTTONDOWN
                     mousePressed = true;
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     OnNonClientMouseDown(
                         new MouseEventArgs(MouseButtons.Left, 0,
                         point.X, point.Y, 0));
@@ -387,7 +390,7 @@ namespace GlassUI
                         OnNonClientClick(EventArgs.Empty);
                     }
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     OnNonClientMouseUp(
                         new MouseEventArgs(MouseButtons.Left, 0,
                         point.X, point.Y, 0));
@@ -396,7 +399,7 @@ namespace GlassUI
                 case 0xa7: // WM_NCMBUTTONDOWN
                     mousePressed = true;
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     OnNonClientMouseDown(
                         new MouseEventArgs(MouseButtons.Middle, 0,
                         point.X, point.Y, 0));
@@ -409,7 +412,7 @@ namespace GlassUI
                         OnNonClientClick(EventArgs.Empty);
                     }
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     OnNonClientMouseUp(
                         new MouseEventArgs(MouseButtons.Middle, 0,
                         point.X, point.Y, 0));
@@ -444,7 +447,7 @@ namespace GlassUI
                             ref trackMouse);
                     }
                     point = PointToControl(
-                        new Point(m.LParam.ToInt32()));
+                        new Point((int)(long)m.LParam));
                     OnNonClientMouseMove(
                         new MouseEventArgs(MouseButtons.None, 0,
                         point.X, point.Y, 0));
@@ -453,7 +456,7 @@ namespace GlassUI
                 case 0x00a4: // WM_NCRBUTTONDOWN
                     mousePressed = true;
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     OnNonClientMouseDown(
                         new MouseEventArgs(MouseButtons.Right, 0,
                         point.X, point.Y, 0));
@@ -463,7 +466,7 @@ namespace GlassUI
                     // Order: context menu, then Click, then MouseUp. In the designer no menu is
                     // shown.
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     if (!DesignMode)
                         RaiseContextMenu();
                     if (mousePressed)
@@ -479,7 +482,7 @@ namespace GlassUI
                 case 0x00ab: // WM_NCXBUTTONDOWN
                     mousePressed = true;
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     // The high word of wParam is 1 for XBUTTON1. Any other value is treated as
                     // XButton2.
                     var button = (GlassUtilities.HIWORD(
@@ -498,7 +501,7 @@ namespace GlassUI
                         OnNonClientClick(EventArgs.Empty);
                     }
                     point = PointToControl(
-                            new Point(m.LParam.ToInt32()));
+                            new Point((int)(long)m.LParam));
                     button = (GlassUtilities.HIWORD(
                             m.WParam.ToInt32()) == 1) ?
                             MouseButtons.XButton1 :

@@ -90,7 +90,7 @@ internal static class NativeMethods
         /// <summary>Owner-drawn control types (ODT_*).</summary>
         public enum UIOWNER
         {
-            LISTVIEW = 102,
+            HEADER = 100,
         }
 
         /// <summary>WM_NCHITTEST results (HT*).</summary>

@@ -607,9 +607,9 @@ namespace GlassUI {
 
             int range = Maximum - Minimum;
             // A frequency of 0 means a single interval spanning the whole range. A negative
-            // frequency is treated as positive.
+            // frequency is treated as positive. A zero range has no interval at all.
             int freq = TickFrequency == 0 ? range : Math.Abs(TickFrequency);
-            int count = range / freq;
+            int count = freq == 0 ? 0 : range / freq;
 
             // The loop runs to count inclusive, and ticks past the end are clamped to the far
             // edge. With range 10 and frequency 3, ticks fall at 0, 3, 6, 9 and the edge.
@@ -625,7 +625,8 @@ namespace GlassUI {
             // px, matching the layout.
             rect.Inflate(-xOffset, -yOffset);
 
-            float distance = horizontal ? rect.Width / range * freq : rect.Height / range * freq;
+            // With a zero range every tick sits at the start, where the thumb is.
+            float distance = range == 0 ? 0 : horizontal ? rect.Width / range * freq : rect.Height / range * freq;
 
             Color foreColor = Color.FromArgb(128, Color.Black);
             Color backColor = Color.FromArgb(128, Color.White);
@@ -716,7 +717,8 @@ namespace GlassUI {
                         graphics.DrawPath(p, path);
                         rect.Inflate(-1, -1);
                         path.Reset();
-                        path.AddPath(GlassUtilities.RoundedRectangle(rect, 2), false);
+                        using (GraphicsPath inner = GlassUtilities.RoundedRectangle(rect, 2))
+                            path.AddPath(inner, false);
                         p.Color = Color.FromArgb(192, Color.White);
                         graphics.DrawPath(p, path);
                     }

@@ -69,6 +69,19 @@ namespace GlassUI.Tests
                 Assert.True((bool)Ui.Call(form, "ProcessDialogKey", Keys.Escape));
                 Assert.Equal("ok;cancel;", clicked);
             }
+
+            // In a modal dialog the button's DialogResult closes the dialog.
+            using (Form dialog = new Form())
+            {
+                GlassButton yes = new GlassButton { DialogResult = DialogResult.Yes };
+                dialog.Controls.Add(yes);
+                dialog.Shown += (sender, e) =>
+                {
+                    yes.PerformClick();
+                    if (dialog.DialogResult == DialogResult.None) dialog.Close();
+                };
+                Assert.Equal(DialogResult.Yes, dialog.ShowDialog());
+            }
         });
 
         [Fact]
@@ -79,9 +92,13 @@ namespace GlassUI.Tests
             {
                 List<CheckState> states = new List<CheckState>();
                 box.CheckStateChanged += (sender, e) => states.Add(box.CheckState);
+                int checkedChanges = 0;
+                box.CheckedChanged += (sender, e) => checkedChanges++;
                 for (int i = 0; i < 3; i++)
                     box.PerformClick();
                 Assert.Equal(new[] { CheckState.Checked, CheckState.Indeterminate, CheckState.Unchecked }, states.ToArray());
+                // Checked changes on the way into Checked and out of Indeterminate only.
+                Assert.Equal(2, checkedChanges);
 
                 // Two states: Indeterminate set from code reads as checked, and a click clears it.
                 box.ThreeState = false;
@@ -104,8 +121,9 @@ namespace GlassUI.Tests
             GlassCheckBox box = new GlassCheckBox { Text = "Box" };
             using (Ui.Show(box))
             {
-                int clicks = 0;
+                int clicks = 0, stateChanges = 0;
                 box.Click += (sender, e) => clicks++;
+                box.CheckStateChanged += (sender, e) => stateChanges++;
                 box.Focus();
                 Ui.Key(box, Keys.Space);
                 Assert.True(box.Checked);
@@ -114,6 +132,8 @@ namespace GlassUI.Tests
                 Ui.Key(box, Keys.Space);
                 Assert.True(box.Checked);
                 Assert.Equal(2, clicks);
+                // Only the state change is reported, not the key presses.
+                Assert.Equal(1, stateChanges);
             }
         });
 
@@ -180,6 +200,33 @@ namespace GlassUI.Tests
                 label.AutoSizeMode = AutoSizeMode.GrowOnly;
                 label.Text = "Glass";
                 Assert.Equal(text + new Size(4, 4), label.Size);
+
+                // An image index past the end of the list sizes and draws as no image.
+                label.ImageList = new ImageList();
+                label.ImageList.Images.Add(Ui.Solid(Color.Red));
+                label.ImageIndex = 1;
+                Assert.Equal(text + new Size(4, 4), label.Size);
+                Ui.Paint(label).Dispose();
+            }
+        });
+
+        [Fact]
+        public void ATranslucentBackColorTintsTheParentBehind() => Ui.Run(() =>
+        {
+            Panel parent = new Panel { BackColor = Color.White, Size = new Size(100, 100) };
+            parent.Controls.AddRange(new Control[] { new GlassLabel { AutoSize = false }, new GlassCheckBox { Top = 30 }, new GlassRadioButton { Top = 60 } });
+            using (Ui.Show(parent))
+            {
+                foreach (Control control in parent.Controls)
+                {
+                    control.Size = new Size(100, 24);
+                    control.BackColor = Color.FromArgb(128, Color.Red);
+                    using (Bitmap bitmap = Ui.Paint(control))
+                    {
+                        Color color = bitmap.GetPixel(control.Width - 10, control.Height / 2);
+                        Assert.True(color.R > 200 && color.G > 100 && color.G < 160 && color.B > 100 && color.B < 160, control.GetType().Name + " " + color);
+                    }
+                }
             }
         });
 
@@ -199,6 +246,13 @@ namespace GlassUI.Tests
                 Assert.Equal(buttonText + new Size(8 + 2, 8 + 2), button.Size);
                 Size boxText = TextRenderer.MeasureText(box.Text, box.Font, new Size(500, 500), TextFormatFlags.SingleLine | TextFormatFlags.TextBoxControl | TextFormatFlags.NoPadding);
                 Assert.Equal(new Size(box.Font.Height + boxText.Width + 4, Math.Max(box.Font.Height, boxText.Height)), box.Size);
+
+                // An image index past the end of the list sizes and draws as no image.
+                button.ImageList = new ImageList();
+                button.ImageList.Images.Add(Ui.Solid(Color.Red));
+                button.ImageIndex = 1;
+                Assert.Equal(buttonText + new Size(8 + 2, 8 + 2), button.Size);
+                Ui.Paint(button).Dispose();
             }
         });
 

@@ -21,6 +21,19 @@ namespace GlassUI.Tests
                 DesignerActionItemCollection items = stackDesigner.ActionLists[0].GetSortedActionItems();
                 Assert.Equal(new[] { "Add panel", "Remove panel" }, items.Cast<DesignerActionItem>().Select(item => item.DisplayName));
 
+                // Selecting a panel of the stack opens it; a panel inside a panel is no page.
+                StackedPanel first = (StackedPanel)host.CreateComponent(typeof(StackedPanel));
+                StackedPanel second = (StackedPanel)host.CreateComponent(typeof(StackedPanel));
+                StackedPanel nested = (StackedPanel)host.CreateComponent(typeof(StackedPanel));
+                stack.StackedPanels.Add(first);
+                stack.StackedPanels.Add(second);
+                first.Controls.Add(nested);
+                ISelectionService selection = (ISelectionService)surface.GetService(typeof(ISelectionService));
+                selection.SetSelectedComponents(new[] { second });
+                Assert.Equal(1, stack.SelectedIndex);
+                selection.SetSelectedComponents(new[] { nested });
+                Assert.Equal(1, stack.SelectedIndex);
+
                 GlassButton button = (GlassButton)host.CreateComponent(typeof(GlassButton));
                 AutoSizeControlDesigner buttonDesigner = Assert.IsType<AutoSizeControlDesigner>(host.GetDesigner(button));
                 Assert.Equal(SelectionRules.AllSizeable, buttonDesigner.SelectionRules & SelectionRules.AllSizeable);

@@ -32,9 +32,12 @@ namespace GlassUI.Tests
                 Assert.False(form.GlazeClientArea);
                 Assert.Equal(3, margins);
 
-                // Scaling the form scales the margin with it.
+                // Scaling the form scales the margin with it; full glass stays full glass.
                 form.Scale(new SizeF(1.5f, 2f));
                 Assert.Equal(new Padding(15, 80, 15, 20), form.GlassMargin);
+                form.GlassMargin = new Padding(-1);
+                form.Scale(new SizeF(2f, 2f));
+                Assert.Equal(new Padding(-1), form.GlassMargin);
             }
         });
 
@@ -46,6 +49,8 @@ namespace GlassUI.Tests
                 ToolStrip a = new ToolStrip(), b = new ToolStrip();
                 Assert.True(form.CanExtend(new MenuStrip()));
                 Assert.False(form.CanExtend(new Button()));
+                // The designer may ask about a strip whose colour was never read or set.
+                Assert.False((bool)Ui.Call(form, "ShouldSerializeGlowColor", a));
 
                 // Without its own colour a strip follows the form's, also after the form's changes.
                 Assert.Equal(Color.Red, form.GetGlowColor(a));
@@ -111,6 +116,11 @@ namespace GlassUI.Tests
                     Assert.True(Light(bitmap.GetPixel(two.Bounds.Left + 4, two.Bounds.Bottom - 3)));
                     Assert.True(Near(background, bitmap.GetPixel(two.Bounds.Left + 4, two.Bounds.Top)));
                 }
+
+                // Text set above or below an image that is not there is still drawn.
+                plain.TextImageRelation = TextImageRelation.ImageAboveText;
+                using (Bitmap bitmap = Paint(strip))
+                    Assert.True(Ui.Count(bitmap, plain.Bounds, color => color.R < 100 && color.G < 100 && color.B < 100) > 5);
             }
         });
 

@@ -1,6 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.Drawing;
+using System.Reflection;
+using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using Xunit;
 
@@ -25,14 +27,17 @@ namespace GlassUI.Tests
         {
             GlassListView list = NewList();
             list.GlowColor = Color.Red;
+            list.Items[0].ForeColor = Color.Blue;
             using (Ui.Show(list))
             {
                 list.Items[1].Selected = true;
                 using (Bitmap bitmap = Ui.Paint(list))
                 {
-                    // The selected item gets a glow-coloured highlight, the other none.
+                    // The selected item gets a glow-coloured highlight, the other none; each
+                    // label is in its item's own colour.
                     Assert.True(Ui.Count(bitmap, list.Items[1].Bounds, Reddish) > 20);
                     Assert.Equal(0, Ui.Count(bitmap, list.Items[0].Bounds, Reddish));
+                    Assert.True(Ui.Count(bitmap, list.Items[0].GetBounds(ItemBoundsPortion.Label), color => color.B > 150 && color.R < 100 && color.G < 100) > 5);
                 }
 
                 list.OwnerDraw = true;
@@ -77,6 +82,26 @@ namespace GlassUI.Tests
                 }
                 Assert.Same(list.Columns[1], drawn);
                 Assert.Equal(0, Ui.Count(bitmap, cell, back));
+
+                // The native header asks for its columns with WM_DRAWITEM; other owner-drawn
+                // items are not columns.
+                typeof(GlassListView).GetField("header", BindingFlags.Instance | BindingFlags.NonPublic).SetValue(list, new NativeHeader(list));
+                Func<NativeMethods.USER32.UIOWNER, int, IntPtr> drawItem = (type, id) =>
+                {
+                    NativeMethods.USER32.DRAWITEMSTRUCT item = new NativeMethods.USER32.DRAWITEMSTRUCT { CtlType = type, itemID = id };
+                    IntPtr lParam = Marshal.AllocHGlobal(Marshal.SizeOf(item));
+                    try
+                    {
+                        Marshal.StructureToPtr(item, lParam, false);
+                        return Ui.Send(list, 0x002B, IntPtr.Zero, lParam);    // WM_DRAWITEM
+                    }
+                    finally
+                    {
+                        Marshal.FreeHGlobal(lParam);
+                    }
+                };
+                Assert.Equal(IntPtr.Zero, drawItem((NativeMethods.USER32.UIOWNER)102, 5));   // ODT_LISTVIEW
+                Assert.Equal((IntPtr)1, drawItem(NativeMethods.USER32.UIOWNER.HEADER, 0));
             }
         });
 

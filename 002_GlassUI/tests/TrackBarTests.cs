@@ -95,6 +95,11 @@ namespace GlassUI.Tests
                 Ui.Call(bar, "OnMouseMove", Ui.Mouse(MouseButtons.Left, 23, 45));
                 Ui.Call(bar, "OnMouseUp", Ui.Mouse(MouseButtons.Left, 23, 45));
                 Assert.Equal(15, bar.Value);
+
+                // With no range left and no tick frequency the bar still paints.
+                bar.Maximum = bar.Minimum;
+                bar.TickFrequency = 0;
+                Ui.Paint(bar).Dispose();
             }
         });
 

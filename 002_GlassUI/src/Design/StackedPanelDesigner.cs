@@ -75,9 +75,10 @@ namespace GlassUI.Design {
                 {
                     StackedPanel panelSelection = (StackedPanel)selectionService.PrimarySelection;
 
-                    // Only a panel that is a direct child of this control changes SelectedIndex.
-                    if (this.Control.Controls.Contains(panelSelection))
-                        ((StackedPanelControl)this.Control).SelectedIndex = this.Control.Controls.IndexOf(panelSelection);
+                    // Only a panel of this panel's own container changes SelectedIndex.
+                    StackedPanelControl container = this.Control.Parent as StackedPanelControl;
+                    if (container != null && container.Controls.Contains(panelSelection))
+                        container.SelectedIndex = container.Controls.IndexOf(panelSelection);
 
                 }
             };
