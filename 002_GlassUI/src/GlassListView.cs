@@ -410,8 +410,11 @@ namespace GlassUI
 			}
 
 			// Draw icons. The icon is a copy or a blank bitmap made for this paint.
-			if (icon != null) e.Graphics.DrawImageUnscaled(icon, iconRectangle);
-			if (icon != null) icon.Dispose();
+			if (icon != null)
+			{
+				e.Graphics.DrawImageUnscaled(icon, iconRectangle);
+				icon.Dispose();
+			}
 
 			// Draw labels.
 			GlassUtilities.DrawThemedText(e.Graphics, e.Item.Text, font, labelRectangle, e.Item.ForeColor, format, 4);
