@@ -558,7 +558,7 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton9.Click
-        vmsg.ShowDialog()
+        MessagesForm.ShowDialog()
 
     End Sub
 

@@ -33,7 +33,7 @@ Public Class SelectDictionaryForm
     Private Sub CloudButton2_Click(sender As System.Object, e As System.EventArgs) Handles CloudButton2.Click
         ' Show is modeless, so this form stays usable while the license window is open. Next can
         ' be pressed without closing the license window first.
-        dvla.Show()
+        LicenseAgreementForm.Show()
     End Sub
 
     ''' <summary>

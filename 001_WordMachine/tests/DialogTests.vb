@@ -50,11 +50,11 @@ Public Class DialogTests
                 Dim choice = Forms.SelectDictionaryForm
                 choice.Show()
                 choice.CloudButton2.PerformClick()
-                Assert.True(Forms.dvla.Visible)
-                Assert.True(Forms.dvla.TextBox1.ReadOnly)
-                Assert.Contains("License Agreement", Forms.dvla.TextBox1.Text)
+                Assert.True(Forms.LicenseAgreementForm.Visible)
+                Assert.True(Forms.LicenseAgreementForm.TextBox1.ReadOnly)
+                Assert.Contains("License Agreement", Forms.LicenseAgreementForm.TextBox1.Text)
                 Assert.True(choice.Visible)
-                Forms.dvla.Close()
+                Forms.LicenseAgreementForm.Close()
                 choice.Close()
             End Sub)
     End Sub

@@ -161,8 +161,8 @@ Public Class MainWindowTests
         Run(Sub()
                 Dim main = MainWindow()
                 Dim text As String = Nothing
-                OnDialog(Function() Forms.vmsg, Sub() main.ToolStripButton9.PerformClick(),
-                         Sub(f) If Forms.vmsg.TextBox1.ReadOnly Then text = Forms.vmsg.TextBox1.Text)
+                OnDialog(Function() Forms.MessagesForm, Sub() main.ToolStripButton9.PerformClick(),
+                         Sub(f) If Forms.MessagesForm.TextBox1.ReadOnly Then text = Forms.MessagesForm.TextBox1.Text)
                 Assert.Contains("WordMachine", text)
             End Sub)
     End Sub

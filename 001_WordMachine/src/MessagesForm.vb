@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The program's messages to its user, shown read-only.
 ''' </summary>
-Public Class vmsg
+Public Class MessagesForm
 
 End Class

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class dvla
+Partial Class MessagesForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -34,24 +34,22 @@ Partial Class dvla
         Me.TextBox1.ReadOnly = True
         Me.TextBox1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.TextBox1.TabIndex = 0
-        Me.TextBox1.Text = "WordMachine License Agreement" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
-            "1. You may install and use WordMachine on any number of computers for your own use." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
-            "2. You may not sell, rent or modify WordMachine or remove its copyright notices." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
-            "3. Meanings of terms are provided by the selected dictionary sites; their content belongs to their respective owners." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
-            "4. WordMachine is provided as is, without warranty of any kind. The author is not liable for any damage arising from its use."
+        Me.TextBox1.Text = "Welcome to WordMachine 1.0.4." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
+            "Choose a dictionary with the Select Dictionary button, type a word in the search box and press Search. " & _
+            "Open in default browser shows the same entry in your web browser. Use Update to check for a newer version."
         '
-        'dvla
+        'MessagesForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(460, 300)
+        Me.ClientSize = New System.Drawing.Size(400, 220)
         Me.Controls.Add(Me.TextBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "dvla"
+        Me.Name = "MessagesForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "WordMachine License Agreement"
+        Me.Text = "Messages"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

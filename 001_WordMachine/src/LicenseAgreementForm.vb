@@ -1,6 +1,6 @@
 ''' <summary>
 ''' WordMachine's license agreement, shown read-only.
 ''' </summary>
-Public Class dvla
+Public Class LicenseAgreementForm
 
 End Class
