@@ -14,7 +14,7 @@ Public Class Form1
     ''' Holds the trimmed third line of config.asc, which ToolStripButton5 hands to Process.Start as
     ''' a target to open.
     ''' </summary>
-    Dim by As String
+    Dim storePage As String
     Dim strHostName As String
     Dim strIPAddress As String
     ''' <summary>
@@ -112,18 +112,17 @@ Public Class Form1
         ' so the value is never shown.
         strIPAddress = System.Net.Dns.GetHostByName(strHostName).AddressList(0).ToString
 
-        Label5.Text = strIPAddress.ToString
+        Label5.Text = strIPAddress
         ' From this point Timer1_Tick owns the UI state.
         Timer1.Enabled = True
 
         'read .asc file
         ConfigBox.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\config.asc", System.Text.Encoding.ASCII)
 
-            ' Under late binding the string arguments convert to integers, so this drops the first
-            ' six characters of the third line of config.asc. A 20-character line leaves its last
-            ' 14 characters. It throws if the file has fewer than three lines or that line is
-            ' shorter than six characters.
-            by = ConfigBox.Lines(2).ToString.Remove("0", "6")
+            ' This drops the first six characters of the third line of config.asc. A 20-character
+            ' line leaves its last 14 characters. It throws if the file has fewer than three lines
+            ' or that line is shorter than six characters.
+            storePage = ConfigBox.Lines(2).Remove(0, 6)
     End Sub
 
     Private Sub AeroGlassButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -553,7 +552,7 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripButton5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
-        System.Diagnostics.Process.Start(by)
+        System.Diagnostics.Process.Start(storePage)
 
     End Sub
 

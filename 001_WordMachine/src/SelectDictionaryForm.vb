@@ -7,13 +7,13 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class SelectDictionaryForm
 
-    Private Sub SD_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub SelectDictionaryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
 
     End Sub
 
 
-    Private Sub SD_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub SelectDictionaryForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' This runs on every close path, including the title-bar close box, not only after Next.
         ' On that path nothing is saved, and the main window returns with its previous label.
         Form1.Show()
@@ -24,7 +24,7 @@ Public Class SelectDictionaryForm
     End Sub
 
 
-    Private Sub SD_close(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub SelectDictionaryForm_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
 
     End Sub
