@@ -242,8 +242,8 @@ namespace GlassUI
 					{
 						// Subitems beyond the number of columns get a null header.
 						int columnIndex = item.SubItems.IndexOf(subItem);
-						ColumnHeader header = Columns.Count > columnIndex ? Columns[item.SubItems.IndexOf(subItem)] : null;
-						DrawListViewSubItemEventArgs drawSubItemArgs = new DrawListViewSubItemEventArgs(e.Graphics, subItem.Bounds, item, subItem, item.Index, item.SubItems.IndexOf(subItem), header, state);
+						ColumnHeader column = Columns.Count > columnIndex ? Columns[item.SubItems.IndexOf(subItem)] : null;
+						DrawListViewSubItemEventArgs drawSubItemArgs = new DrawListViewSubItemEventArgs(e.Graphics, subItem.Bounds, item, subItem, item.Index, item.SubItems.IndexOf(subItem), column, state);
 						OnDrawSubItem(drawSubItemArgs);
 					}
 				}
@@ -556,10 +556,10 @@ namespace GlassUI
 			GlassUtilities.DrawThemedText(graphics, text, Font, bounds, GroupForeColor, format, 8);
 			// The measured width cuts a gap in the divider line so it does not run through the
 			// text.
-			Size overrideHintSize = GlassUtilities.MeasureThemedText(graphics, text, Font, bounds.Size, format, 8);
+			Size textSize = GlassUtilities.MeasureThemedText(graphics, text, Font, bounds.Size, format, 8);
 
 			int textMiddle = bounds.Top + bounds.Height / 2;
-			Rectangle textBounds = new Rectangle(bounds.Location, new Size(overrideHintSize.Width, bounds.Height));
+			Rectangle textBounds = new Rectangle(bounds.Location, new Size(textSize.Width, bounds.Height));
 			switch (textAlignment)
 			{
 				case HorizontalAlignment.Center:
@@ -699,7 +699,7 @@ namespace GlassUI
 		/// <remarks>Used for trick "fake" transparency</remarks>
 		internal void DrawParentBackground(Graphics graphics)
 		{
-			GraphicsContainer g = graphics.BeginContainer();
+			GraphicsContainer container = graphics.BeginContainer();
 			Rectangle bounds = this.Bounds;
 			checked
 			{
@@ -719,11 +719,11 @@ namespace GlassUI
 
 			graphics.ResetTransform();
 			// The container restores the caller's transform and state.
-			graphics.EndContainer(g);
+			graphics.EndContainer(container);
 		}
 
 		[SecurityPermission(SecurityAction.Demand, Flags = SecurityPermissionFlag.UnmanagedCode)]
-		private Rectangle GroupBoundsInternal(int index)
+		private Rectangle GroupBoundsInternal(int groupId)
 		{
 			RECT rc = default(RECT);
 			// For this message the top field is an input that selects which rectangle of the group
@@ -731,7 +731,7 @@ namespace GlassUI
 			rc.top = 1;
 			IntPtr rcPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(rc));
 			Marshal.StructureToPtr(rc, rcPtr, true);
-			SendMessage(Handle, ListViewMessage.LVM_GETGROUPRECT, (IntPtr)index, rcPtr);
+			SendMessage(Handle, ListViewMessage.LVM_GETGROUPRECT, (IntPtr)groupId, rcPtr);
 			rc = (RECT)Marshal.PtrToStructure(rcPtr, typeof(RECT));
 			Marshal.FreeCoTaskMem(rcPtr);
 			return rc.ToRectangle();

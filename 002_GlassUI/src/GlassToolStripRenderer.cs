@@ -308,14 +308,14 @@ namespace GlassUI
 
         protected override void OnRenderSeparator(ToolStripSeparatorRenderEventArgs e)
         {
-            bool dispose1 = true;
-            bool dispose2 = true;
+            bool disposeDarkPen = true;
+            bool disposeLightPen = true;
 
-            Color c1 = Color.FromArgb(128, Color.Black);
-            Color c2 = Color.FromArgb(128, Color.White);
+            Color darkColor = Color.FromArgb(128, Color.Black);
+            Color lightColor = Color.FromArgb(128, Color.White);
             
-            Pen pen1 = new Pen(c1);
-            Pen pen2 = new Pen(c2);
+            Pen darkPen = new Pen(darkColor);
+            Pen lightPen = new Pen(lightColor);
             
             Rectangle bounds = new Rectangle(Point.Empty, e.Item.Size);
 
@@ -388,8 +388,8 @@ namespace GlassUI
                     bool rightToLeft = e.Item.RightToLeft == RightToLeft.Yes;
                     // Dark line on the left and light line one pixel to its right, swapped in RTL;
                     // the light line is also one pixel lower.
-                    Pen penTop = (rightToLeft) ? pen2 : pen1;
-                    Pen penBottom = (rightToLeft) ? pen1 : pen2;
+                    Pen penTop = (rightToLeft) ? lightPen : darkPen;
+                    Pen penBottom = (rightToLeft) ? darkPen : lightPen;
 
                     int midPoint = bounds.Width / 2;
                     e.Graphics.DrawLine(penTop, midPoint, bounds.Top, midPoint, bounds.Bottom - 1);
@@ -417,7 +417,7 @@ namespace GlassUI
                     // Line sits at half the height: a 7-pixel separator draws at y 3, the light
                     // line at y 4.
                     int midPoint = bounds.Height / 2;
-                    e.Graphics.DrawLine(pen1, bounds.Left, midPoint, bounds.Right - 1, midPoint);
+                    e.Graphics.DrawLine(darkPen, bounds.Left, midPoint, bounds.Right - 1, midPoint);
 
                     // Every ToolStripSeparator counts as a context separator, so drop-down menus
                     // get only the dark line; all other horizontal separators also get the light
@@ -425,19 +425,19 @@ namespace GlassUI
                     if (!isContextSeparator || isMenuSeparator)
                     {
                         midPoint++;
-                        e.Graphics.DrawLine(pen2, bounds.Left + 1, midPoint, bounds.Right - 1, midPoint);
+                        e.Graphics.DrawLine(lightPen, bounds.Left + 1, midPoint, bounds.Right - 1, midPoint);
                     }
                 }
             }
             finally
             {
-                if (dispose1 && pen1 != null)
+                if (disposeDarkPen && darkPen != null)
                 {
-                    pen1.Dispose();
+                    darkPen.Dispose();
                 }
-                if (dispose2 && pen2 != null)
+                if (disposeLightPen && lightPen != null)
                 {
-                    pen2.Dispose();
+                    lightPen.Dispose();
                 }
             }
         }
@@ -724,7 +724,7 @@ namespace GlassUI
             GlassForm form = toolStrip.FindForm() as GlassForm;
 
             Color systemHighlightColor = SystemColors.Highlight;
-            Color systemHighlightColor3 = Color.FromArgb(192, Color.White);
+            Color tabEdgeColor = Color.FromArgb(192, Color.White);
             // Tab fills fade to the item's back colour, or to transparent when the strip sits on
             // glass.
             Color transparentColor = item.BackColor;
@@ -783,7 +783,7 @@ namespace GlassUI
                 fillRectangle.Height = fillRectangle.Height + 1;
                 fillRectangle.Width = fillRectangle.Width + 1;
 
-                using (Brush b = new LinearGradientBrush(fillRectangle, systemHighlightColor3, transparentColor, angle))
+                using (Brush b = new LinearGradientBrush(fillRectangle, tabEdgeColor, transparentColor, angle))
                     e.Graphics.FillPath(b, scalePath);
 
                 // Back to normal blending, so the glow and borders below mix over the fill instead
@@ -992,8 +992,8 @@ namespace GlassUI
                         systemHighlightColor = form.GlowColor;
                 }
 
-                Color systemHighlightColor2 = Color.FromArgb(128, Color.White);
-                Color systemHighlightColor3 = Color.FromArgb(128, Color.Black);
+                Color gradientTop = Color.FromArgb(128, Color.White);
+                Color gradientBottom = Color.FromArgb(128, Color.Black);
 
                 Rectangle bounds = itemBounds;
                 bounds.Width = bounds.Width - 1;
@@ -1005,11 +1005,11 @@ namespace GlassUI
                 // FromArgb(alpha, color) replaces the alpha.
                 if (pressed || isChecked)
                 {
-                    systemHighlightColor2 = systemHighlightColor;
-                    systemHighlightColor3 = systemHighlightColor;
+                    gradientTop = systemHighlightColor;
+                    gradientBottom = systemHighlightColor;
                 }
 
-                using (Brush b = new LinearGradientBrush(bounds, Color.FromArgb(192, systemHighlightColor2), systemHighlightColor3, LinearGradientMode.Vertical) { WrapMode = WrapMode.TileFlipX })
+                using (Brush b = new LinearGradientBrush(bounds, Color.FromArgb(192, gradientTop), gradientBottom, LinearGradientMode.Vertical) { WrapMode = WrapMode.TileFlipX })
                     graphics.FillPath(b, path);
 
                 graphics.CompositingMode = System.Drawing.Drawing2D.CompositingMode.SourceOver;

@@ -341,7 +341,7 @@ namespace GlassUI
             // The clip region is read through the Graphics before GetHdc. The Graphics cannot be
             // used again until ReleaseHdc.
             Region clip = graphics.Clip;
-            IntPtr clipHdc = clip.GetHrgn( graphics );
+            IntPtr clipHrgn = clip.GetHrgn( graphics );
             IntPtr hdc = graphics.GetHdc();
             IntPtr mDC = NativeMethods.GDI32.CreateCompatibleDC( hdc );
 
@@ -395,11 +395,11 @@ namespace GlassUI
             // the clip region into the target DC limits the blit to the Graphics clip.
             if( retVal.ToInt32() == 0 )
             {
-                NativeMethods.GDI32.SelectObject( hdc, clipHdc );
+                NativeMethods.GDI32.SelectObject( hdc, clipHrgn );
                 NativeMethods.GDI32.BitBlt( hdc, bounds.Left, bounds.Top, bounds.Width, bounds.Height, mDC, 0, 0,
                     ( uint ) NativeMethods.GDI32.TernaryRasterOperations.SRCCOPY );
             }
-            NativeMethods.GDI32.DeleteObject( clipHdc );
+            NativeMethods.GDI32.DeleteObject( clipHrgn );
             clip.Dispose();
 
             // The memory DC gets its own font and bitmap back, so both can be deleted.
@@ -449,12 +449,12 @@ namespace GlassUI
                 IntPtr hFont    = font.ToHfont();
                 IntPtr oldFont  = NativeMethods.GDI32.SelectObject( hdc, hFont );
                 NativeMethods.USER32.RECT textBounds = new NativeMethods.USER32.RECT( new Rectangle( Point.Empty, size ) );
-                NativeMethods.USER32.RECT shadowBounds;
+                NativeMethods.USER32.RECT extentBounds;
 
                 // The result is an HRESULT. On failure the size stays empty, so only the glow
                 // padding below is returned.
-                if( NativeMethods.UXTHEME.GetThemeTextExtent( hTheme, hdc, 0, 0, text, -1, ( int ) format, ref textBounds, out shadowBounds ) == 0 )
-                    retVal = shadowBounds.ToRectangle().Size;
+                if( NativeMethods.UXTHEME.GetThemeTextExtent( hTheme, hdc, 0, 0, text, -1, ( int ) format, ref textBounds, out extentBounds ) == 0 )
+                    retVal = extentBounds.ToRectangle().Size;
 
                 NativeMethods.GDI32.SelectObject( hdc, oldFont );
                 NativeMethods.GDI32.DeleteObject( hFont );
@@ -553,8 +553,8 @@ namespace GlassUI
             bool isHorizontal          = ((int) textImageRelation > 2);
             // True when the image comes first (before or above). In that case the image alignment
             // positions the whole content block.
-            bool isTextAgainstAnyEdge  = (textImageRelation == TextImageRelation.ImageBeforeText) || (textImageRelation == TextImageRelation.ImageAboveText);
-            int alignment              = ( int ) ( isTextAgainstAnyEdge ? imageAlignment : textAlignment );
+            bool imageFirst            = (textImageRelation == TextImageRelation.ImageBeforeText) || (textImageRelation == TextImageRelation.ImageAboveText);
+            int alignment              = ( int ) ( imageFirst ? imageAlignment : textAlignment );
             Rectangle contentBounds    = bounds;
             Size imageSize;
             Size maxTextbounds;
@@ -627,7 +627,7 @@ namespace GlassUI
                 {
                     // When the image comes first it sits at the left of the block, otherwise at
                     // the right.
-                    if( isTextAgainstAnyEdge )
+                    if( imageFirst )
                     {
                         imageBounds.X = contentBounds.X;
                     }
@@ -666,7 +666,7 @@ namespace GlassUI
                     {
                         // When the image comes first it sits at the top of the block, otherwise at
                         // the bottom.
-                        if( isTextAgainstAnyEdge )
+                        if( imageFirst )
                         {
                             imageBounds.Y = contentBounds.Y;
                         }
@@ -694,7 +694,7 @@ namespace GlassUI
             if( isHorizontal )
             {
                 // The text takes the side opposite the image.
-                if( isTextAgainstAnyEdge )
+                if( imageFirst )
                 {
                     textBounds.X = contentBounds.Right - textSize.Width ;
                 }
@@ -732,7 +732,7 @@ namespace GlassUI
                 {
                     // The text takes the end opposite the image: the bottom when the image is
                     // above.
-                    if( isTextAgainstAnyEdge )
+                    if( imageFirst )
                     {
                         textBounds.Y = contentBounds.Bottom - textSize.Height;
                     }

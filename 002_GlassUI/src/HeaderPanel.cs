@@ -269,9 +269,9 @@ namespace GlassUI
                 case 0x83: // WM_NCCALCSIZE
                     if (m.WParam.Equals(IntPtr.Zero))
                     {
-                        var RECT = (NativeMethods.USER32.RECT)m.GetLParam(
+                        var rect = (NativeMethods.USER32.RECT)m.GetLParam(
                             typeof(NativeMethods.USER32.RECT));
-                        var rectangle = RECT.ToRectangle();
+                        var rectangle = rect.ToRectangle();
                         OnNonClientCalcSize(ref rectangle);
                         Marshal.StructureToPtr(
                             new NativeMethods.USER32.RECT(rectangle),
@@ -279,13 +279,13 @@ namespace GlassUI
                     }
                     else
                     {
-                        var NCCALCSIZE_PARAMS = (NativeMethods.USER32.NCCALCSIZE_PARAMS)m.GetLParam(
+                        var calcSizeParams = (NativeMethods.USER32.NCCALCSIZE_PARAMS)m.GetLParam(
                             typeof(NativeMethods.USER32.NCCALCSIZE_PARAMS));
-                        var rectangle = NCCALCSIZE_PARAMS.rgrc0.ToRectangle();
+                        var rectangle = calcSizeParams.rgrc0.ToRectangle();
                         OnNonClientCalcSize(ref rectangle);
-                        NCCALCSIZE_PARAMS.rgrc0 = new NativeMethods.USER32.RECT(rectangle);
+                        calcSizeParams.rgrc0 = new NativeMethods.USER32.RECT(rectangle);
                         Marshal.StructureToPtr(
-                            NCCALCSIZE_PARAMS, m.LParam, true);
+                            calcSizeParams, m.LParam, true);
                     }
                     // A zero result keeps the client area's top-left where the shrunk rectangle
                     // puts it.
@@ -579,15 +579,15 @@ namespace GlassUI
                 clientRectangle.Width = info.rcClient.right - info.rcClient.left;
                 clientRectangle.Height = info.rcClient.bottom - info.rcClient.top;
             }
-            var rect = info.rcWindow.ToRectangle();
-            var rect2 = info.rcClient.ToRectangle();
+            var windowBounds = info.rcWindow.ToRectangle();
+            var clientBounds = info.rcClient.ToRectangle();
             // The clip is the whole window minus a full-width band over the client rows, which
             // leaves only the caption strip. Buffer.Render therefore cannot overdraw client
             // content.
-            var clip = new Region(RectangleToControl(rect));
-            var rect3 = new Rectangle(rect.Left, rect2.Top,
-                rect.Width, rect2.Height);
-            clip.Exclude(RectangleToControl(rect3));
+            var clip = new Region(RectangleToControl(windowBounds));
+            var clientBand = new Rectangle(windowBounds.Left, clientBounds.Top,
+                windowBounds.Width, clientBounds.Height);
+            clip.Exclude(RectangleToControl(clientBand));
             nint hclip = clip.GetHrgn(buffer.Graphics);
             // SelectClipRgn copies the region, so hclip can be deleted once the clip is cleared.
             if (!hclip.Equals(IntPtr.Zero))

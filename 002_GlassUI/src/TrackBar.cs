@@ -362,8 +362,8 @@ namespace GlassUI {
         /// <summary>
         /// Read once per instance, so later changes to the system wheel settings are not picked up.
         /// </summary>
-        int WHEEL_DELTA = SystemInformation.MouseWheelScrollDelta;
-        int WHEEL_LINES = SystemInformation.MouseWheelScrollLines;
+        int wheelDelta = SystemInformation.MouseWheelScrollDelta;
+        int wheelLines = SystemInformation.MouseWheelScrollLines;
 
         private bool Horizontal {
             get {
@@ -457,9 +457,9 @@ namespace GlassUI {
         {
             base.OnMouseWheel(e);
 
-            // Dividing first gives whole notches: a delta of 120 with WHEEL_DELTA 120 and 3 lines
+            // Dividing first gives whole notches: a delta of 120 with wheelDelta 120 and 3 lines
             // adds 3, while a partial delta below 120 adds 0. The step ignores SmallChange.
-            Value += e.Delta / WHEEL_DELTA * WHEEL_LINES;
+            Value += e.Delta / wheelDelta * wheelLines;
         }
 
         protected override void OnMouseDown(MouseEventArgs e)
