@@ -492,8 +492,7 @@ namespace GlassUI
 
         public override string ToString()
         {
-            string description = base.ToString();
-            return description + ", CheckState: " + (int)CheckState;
+            return base.ToString() + ", CheckState: " + (int)CheckState;
         }
 
         public void PerformClick()

@@ -341,7 +341,7 @@ namespace GlassUI {
                 NativeMethods.DWMAPI.MARGINS margins = new NativeMethods.DWMAPI.MARGINS(GlassMargin.Left, GlassMargin.Right, GlassMargin.Top, GlassMargin.Bottom);
                 // MARGINS takes left, right, top, bottom in that order. True only when the HRESULT
                 // is S_OK (0).
-                return ((Int32)NativeMethods.DWMAPI.DwmExtendFrameIntoClientArea(Handle, ref margins)) == 0;
+                return NativeMethods.DWMAPI.DwmExtendFrameIntoClientArea(Handle, ref margins) == 0;
             }
             return false;
         }
@@ -354,7 +354,7 @@ namespace GlassUI {
                 // whole window.
                 windowBlurred.dwFlags = NativeMethods.DWMAPI.DwmBlurBehindFlags.DWM_BB_ENABLE;
                 windowBlurred.fEnable = true;
-                return ((Int32)NativeMethods.DWMAPI.DwmEnableBlurBehindWindow(Handle, ref windowBlurred)) == 0;
+                return NativeMethods.DWMAPI.DwmEnableBlurBehindWindow(Handle, ref windowBlurred) == 0;
             }
             return false;
         }
@@ -409,7 +409,7 @@ namespace GlassUI {
             // DoubleBuffered is protected on Control, so it is found by non-public reflection; if
             // the lookup fails, the control is left unchanged.
             if(property == null) return;
-            property.SetValue(control, (Boolean)true, null);
+            property.SetValue(control, true, null);
         }
 
         ///<summary>Loops through all controls and their children and double buffers all child controls added in the form.</summary>

@@ -778,12 +778,12 @@ namespace GlassUI
 
 		private int GroupCountInternal()
 		{
-			return ((IntPtr)SendMessage(Handle, ListViewMessage.LVM_GETGROUPCOUNT, IntPtr.Zero, IntPtr.Zero)).ToInt32();
+			return SendMessage(Handle, ListViewMessage.LVM_GETGROUPCOUNT, IntPtr.Zero, IntPtr.Zero).ToInt32();
 		}
 
 		private int HotItemInternal()
 		{
-			return ((IntPtr)SendMessage(Handle, ListViewMessage.LVM_GETHOTITEM, IntPtr.Zero, IntPtr.Zero)).ToInt32();
+			return SendMessage(Handle, ListViewMessage.LVM_GETHOTITEM, IntPtr.Zero, IntPtr.Zero).ToInt32();
 		}
 
 		[SecurityPermission(SecurityAction.Demand, Flags = SecurityPermissionFlag.UnmanagedCode)]
@@ -797,7 +797,7 @@ namespace GlassUI
 			IntPtr hitTestPtr = Marshal.AllocHGlobal(Marshal.SizeOf(hitTestInfo));
 			Marshal.StructureToPtr(hitTestInfo, hitTestPtr, true);
 
-			int groupIndex = ((IntPtr)SendMessage(Handle, ListViewMessage.LVM_HITTEST, (IntPtr)(-1), hitTestPtr)).ToInt32();
+			int groupIndex = SendMessage(Handle, ListViewMessage.LVM_HITTEST, (IntPtr)(-1), hitTestPtr).ToInt32();
 
 			hitTestInfo = (LVHITTESTINFO)Marshal.PtrToStructure(hitTestPtr, typeof(LVHITTESTINFO));
 			Marshal.FreeHGlobal(hitTestPtr);
@@ -813,7 +813,7 @@ namespace GlassUI
 		{
 			// The W message takes a UTF-16 string, freed once the width is read.
 			IntPtr textPtr = Marshal.StringToHGlobalUni(text);
-			int width = ((IntPtr)SendMessage(Handle, ListViewMessage.LVM_GETSTRINGWIDTHW, IntPtr.Zero, textPtr)).ToInt32();
+			int width = SendMessage(Handle, ListViewMessage.LVM_GETSTRINGWIDTHW, IntPtr.Zero, textPtr).ToInt32();
 			Marshal.FreeHGlobal(textPtr);
 
 			return width;

@@ -472,8 +472,7 @@ namespace GlassUI
 
         public override string ToString()
         {
-            string s= base.ToString();
-            return s + ", Checked: " + this.Checked.ToString(CultureInfo.CurrentCulture);
+            return base.ToString() + ", Checked: " + this.Checked.ToString(CultureInfo.CurrentCulture);
         }
 
         protected virtual void OnCheckedChanged(EventArgs eventArgs)

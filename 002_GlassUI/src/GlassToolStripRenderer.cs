@@ -899,7 +899,7 @@ namespace GlassUI
                     {
                         if (owner.IsDropDown)
                         {
-                            return TopMostToolStrip((ToolStripDropDown)owner);
+                            return TopMostToolStrip(owner);
                         }
                         return owner;
                     }
