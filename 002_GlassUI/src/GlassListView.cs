@@ -527,7 +527,7 @@ namespace GlassUI
 						}
 						// A nonzero result marks WM_DRAWITEM as handled for header items, whether
 						// or not a device context was supplied.
-						m.Result = (IntPtr)1;
+						m.Result = (IntPtr)(int)TrueFalse.TRUE;
 					}
 					break;
 			}

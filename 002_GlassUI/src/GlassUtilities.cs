@@ -548,9 +548,9 @@ namespace GlassUI
         public static void RenderStandardContent( Graphics graphics, Rectangle bounds, string text, Font font, Image image, System.Drawing.ContentAlignment textAlignment, System.Drawing.ContentAlignment imageAlignment, TextImageRelation textImageRelation, Color textColor, bool wordWrap, int glowSize, bool enabled, TextFormatFlags format )
         {
             // TextImageRelation values are Overlay 0, ImageAboveText 1, TextAboveImage 2,
-            // ImageBeforeText 4 and TextBeforeImage 8, so values above 2 place image and text side
-            // by side.
-            bool isHorizontal          = ((int) textImageRelation > 2);
+            // ImageBeforeText 4 and TextBeforeImage 8, so values above TextAboveImage place image
+            // and text side by side.
+            bool isHorizontal          = (textImageRelation > TextImageRelation.TextAboveImage);
             // True when the image comes first (before or above). In that case the image alignment
             // positions the whole content block.
             bool imageFirst            = (textImageRelation == TextImageRelation.ImageBeforeText) || (textImageRelation == TextImageRelation.ImageAboveText);

@@ -16,7 +16,7 @@ namespace GlassUI.Design
 
             // HTBORDER (18), which HeaderPanel gives its header, becomes HTCLIENT (1).
             if (m.Msg == 0x0084 && m.Result.ToInt32() == 18) //WM_NCHITTEST
-                m.Result = new IntPtr(1);
+                m.Result = new IntPtr((int)NativeMethods.USER32.HitTest.HTCLIENT);
         }
     }
 }

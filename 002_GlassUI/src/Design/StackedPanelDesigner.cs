@@ -61,7 +61,7 @@ namespace GlassUI.Design {
             } else if (m.Msg == 0x0084) { //WM_NCHITTEST 
                 // A border hit (HTBORDER, 18) is reported as a client hit (HTCLIENT, 1), so the
                 // click reaches the control.
-                if (m.Result.ToInt32() == 18) m.Result = new IntPtr(1);
+                if (m.Result.ToInt32() == 18) m.Result = new IntPtr((int)NativeMethods.USER32.HitTest.HTCLIENT);
 
             }
 
