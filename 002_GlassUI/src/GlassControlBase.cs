@@ -175,7 +175,7 @@ namespace GlassUI {
             // Shifts into the parent's coordinates. For a control at (20,30), the parent's pixel
             // (20,30) lands at this control's (0,0). checked makes an overflow throw instead of
             // wrapping.
-            checked { graphics.TranslateTransform(0 - Left, 0 - Top); }
+            checked { graphics.TranslateTransform(-Left, -Top); }
             // Bounds is in parent coordinates, so after the shift it covers exactly this control's
             // client area.
             PaintEventArgs args = new PaintEventArgs(graphics, bounds);

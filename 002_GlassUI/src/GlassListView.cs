@@ -706,7 +706,7 @@ namespace GlassUI
 				// Shifts drawing so the parent paints in its own coordinates. The clip rectangle
 				// is this control's bounds in parent coordinates. Checked arithmetic throws on
 				// overflow.
-				graphics.TranslateTransform(0 - this.Left, 0 - this.Top);
+				graphics.TranslateTransform(-this.Left, -this.Top);
 			}
 
 			// It only invoked OnPaintBackground and OnPaint event but not DrawToBitmap.

@@ -75,7 +75,7 @@ namespace GlassUI
 
                 if (rightToLeft)
                     for (int i = 0; i < dotCount; i++)
-                        dots[i].Offset(0 - offset, 0);
+                        dots[i].Offset(-offset, 0);
 
                 using (Brush whiteBrush = new SolidBrush(Color.FromArgb(128, Color.White)))
                     graphics.FillRectangles(whiteBrush, dots);

@@ -321,7 +321,7 @@ namespace GlassUI
                                 var paintEventArgs = new PaintEventArgs(graphics, bounds);
                                 checked
                                 {
-                                    graphics.TranslateTransform(0 - Left, 0 - Top);
+                                    graphics.TranslateTransform(-Left, -Top);
                                 }
                                 InvokePaintBackground(this, paintEventArgs);
                                 InvokePaint(this, paintEventArgs);
@@ -621,12 +621,12 @@ namespace GlassUI
         private void RaiseContextMenu()
         {
             var point = Control.MousePosition;
-            if (ContextMenu is ContextMenu)
+            if (ContextMenu != null)
             {
                 ContextMenu.Show(this,
                     PointToClient(point));
             }
-            else if (ContextMenuStrip is ContextMenuStrip)
+            else if (ContextMenuStrip != null)
             {
                 ContextMenuStrip.Show(this,
                     PointToClient(point));
@@ -651,10 +651,10 @@ namespace GlassUI
             var virtualPoint = Parent.PointToScreen(Bounds.Location);
             // With right-to-left layout, the origin is moved left by the control's width.
             if (RightToLeft == RightToLeft.Yes)
-                virtualPoint.Offset(checked(0 - Bounds.Width), 0);
+                virtualPoint.Offset(checked(-Bounds.Width), 0);
             checked
             {
-                point.Offset(0 - virtualPoint.X, 0 - virtualPoint.Y);
+                point.Offset(-virtualPoint.X, -virtualPoint.Y);
             }
             return point;
         }
@@ -665,10 +665,10 @@ namespace GlassUI
             if (Parent is null) return Rectangle.Empty;
             var virtualPoint = Parent.PointToScreen(Bounds.Location);
             if (RightToLeft == RightToLeft.Yes)
-                virtualPoint.Offset(checked(0 - Bounds.Width), 0);
+                virtualPoint.Offset(checked(-Bounds.Width), 0);
             checked
             {
-                rectangle.Offset(0 - virtualPoint.X, 0 - virtualPoint.Y);
+                rectangle.Offset(-virtualPoint.X, -virtualPoint.Y);
             }
             return rectangle;
         }
@@ -782,7 +782,7 @@ namespace GlassUI
             checked
             {
                 // Moving by -Left/-Top lines the parent's drawing up with this control's origin.
-                graphics.TranslateTransform(0 - Left, 0 - Top);
+                graphics.TranslateTransform(-Left, -Top);
             }
             var paintEventArgs =
                 new PaintEventArgs(graphics, bounds);
@@ -820,7 +820,7 @@ namespace GlassUI
             // The Image property is the fallback. A valid ImageIndex replaces it, and a key found
             // in the list replaces both.
             var image = Image;
-            if (ImageList is ImageList)
+            if (ImageList != null)
             {
                 if (ImageIndex != -1)
                 {
